@@ -270,7 +270,7 @@ Public Class Main
                 lbSelectit.Text = "Select from the list the collection you want to remove"
                 m_list.BackColor = Color.Salmon
                 labelon()
-                filetarget = "c:\Program files\Beldaria\infobank\collectionlist.txt"
+                filetarget = infobankfolder & "/collectionlist.txt"
 
             Else
 
@@ -352,7 +352,7 @@ Public Class Main
                     removalcardnumber = cdnb
                     ' The card file is the card number inside the collection and topic folders,
                     ' matching how cards are loaded.
-                    cardfilename = "c:\Program files\Beldaria\infobank\" & collectiontarget & "\" & topictarget & "\" & cdnb
+                    cardfilename = infobankfolder & "/" & collectiontarget & "/" & topictarget & "/" & cdnb
                     m_list.Items.Remove(m_list.SelectedItem)
                     Maincard.Clear()
                     ' Drops every register entry with this card number and writes the removal
@@ -478,7 +478,7 @@ Public Class Main
 
 
                     'renew the titlelist file
-                    Dim fs_titles0 As New FileStream("c:\Program files\Beldaria\infobank\titlelist.txt", FileMode.Append)
+                    Dim fs_titles0 As New FileStream(infobankfolder & "/titlelist.txt", FileMode.Append)
                     Dim all_titles0 As New StreamWriter(fs_titles0)
                     all_titles0.WriteLine(selectedcardtitle)
                     all_titles0.Close()
@@ -556,10 +556,10 @@ Public Class Main
             ' collection0 keeps the name for the topic view label after collectiontarget changes.
             collectiontarget = m_list.SelectedItem
             collection0 = collectiontarget
-            collectionlocation = "c:\Program files\Beldaria\infobank\" & collectiontarget
+            collectionlocation = infobankfolder & "/" & collectiontarget
             ' Each collection folder holds a topic list named after the collection. For example,
             ' "Recipes" gives Recipes\RecipesTopic.txt.
-            topiclocation = collectionlocation & "\" & collectiontarget & "Topic.txt"
+            topiclocation = collectionlocation & "/" & collectiontarget & "Topic.txt"
             filetarget = topiclocation
             listread()
             switch = 2
@@ -592,7 +592,7 @@ Public Class Main
             topictarget = m_list.SelectedItem
             ' Keeps the topic so renewcardlist can reload it after a title change.
             deletedtopictarget = topictarget
-            cardlocation = collectionlocation & "\" & topictarget
+            cardlocation = collectionlocation & "/" & topictarget
             ' The card titles come from the binary register, not from the files in the topic
             ' folder.
             m_list.Items.Clear()
@@ -623,7 +623,7 @@ Public Class Main
             collectionout = m_list.SelectedItem
             ' Before the folder is deleted, the list entry is removed and collectionsave rewrites
             ' the collection list from the remaining items, so the order matters.
-            rempath = "c:\Program files\Beldaria\infobank\" & m_list.SelectedItem & "\"
+            rempath = infobankfolder & "/" & m_list.SelectedItem & "/"
             m_list.Items.Remove(m_list.SelectedItem)
             collection_editor_deletion_set()
             collectionsave()
@@ -649,8 +649,8 @@ Public Class Main
             'Remove a topic
 
             labelon()
-            topicfilename = "c:\Program files\Beldaria\infobank\" & collectiontarget & "\" & collectiontarget & "Topic.txt"
-            temptopictarget = "c:\Program files\Beldaria\infobank" & "\" & collectiontarget & "\" & m_list.SelectedItem & "\"
+            topicfilename = infobankfolder & "/" & collectiontarget & "/" & collectiontarget & "Topic.txt"
+            temptopictarget = infobankfolder & "/" & collectiontarget & "/" & m_list.SelectedItem & "/"
             topicout = m_list.SelectedItem
             m_list.Items.Remove(m_list.SelectedItem)
             ' The register is purged before the files are deleted, so it changes even when the
@@ -706,7 +706,7 @@ Public Class Main
                     Exit Sub
 
                 End If
-                newcollection = "c:\program files\Beldaria\infobank\" & newcollectionname
+                newcollection = infobankfolder & "/" & newcollectionname
                 Try  ' checking for spaces and puntuaction marks
                     ' Creating and removing a scratch folder tests whether the name is a valid
                     ' folder name. Invalid characters make CreateDirectory throw.
@@ -729,7 +729,7 @@ Public Class Main
                 collectionsave()
                 ' changing from old collection to new one
                 Dim collectionchange As String
-                collectionchange = "c:\program files\beldaria\infobank\" & oldcollectionname
+                collectionchange = infobankfolder & "/" & oldcollectionname
                 Dim directories() As String = Directory.GetFileSystemEntries(collectionchange)
                 Dim str As String
                 Dim dir As String
@@ -742,8 +742,8 @@ Public Class Main
                 ' The topic list file is named after its collection, so it is renamed after the
                 ' folder moves. For example, renaming Old to New copies New\OldTopic.txt to
                 ' New\NewTopic.txt, then deletes the old file.
-                newcollectionTopicfile = newcollection + "\" + newcollectionname + "Topic.txt"
-                oldcollectionTopicfile = newcollection + "\" + oldcollectionname + "Topic.txt"
+                newcollectionTopicfile = newcollection + "/" + newcollectionname + "Topic.txt"
+                oldcollectionTopicfile = newcollection + "/" + oldcollectionname + "Topic.txt"
                 File.Copy(oldcollectionTopicfile, newcollectionTopicfile)
                 File.Delete(oldcollectionTopicfile)
 
@@ -755,7 +755,7 @@ Public Class Main
                 arraysets = New ArrayList
                 ' Read, append, rewrite: the whole list of renames is kept. FileMode.Open throws
                 ' if the file does not exist.
-                sets = New FileStream("c:\program files\Beldaria\infobank\collectionset.bin", FileMode.Open)
+                sets = New FileStream(infobankfolder & "/collectionset.bin", FileMode.Open)
                 formatter = New BinaryFormatter
                 Try
                     arraysets = CType(formatter.Deserialize(sets), ArrayList)
@@ -767,7 +767,7 @@ Public Class Main
                 End Try
                 sets.Close()
                 arraysets.Add(MySets)
-                stringtowrite = "c:\program files\Beldaria\infobank\collectionset.bin"
+                stringtowrite = infobankfolder & "/collectionset.bin"
                 values = New FileStream(stringtowrite, FileMode.Create)
                 formatter.Serialize(values, arraysets)
                 values.Close()
@@ -807,7 +807,7 @@ Public Class Main
 
             End If
 
-            newtopicfolder = "c:\program files\Beldaria\infobank\" & collectiontarget & "\" & newtopicname
+            newtopicfolder = infobankfolder & "/" & collectiontarget & "/" & newtopicname
             Try
                 ' Same folder-name probe as for collections.
                 Directory.CreateDirectory(newtopicfolder) 'checking for new name folder
@@ -827,7 +827,7 @@ Public Class Main
             m_list.Items.Remove(oldtopicname)
             m_list.Items.Add(newtopicname)
 
-            tempfolder = "c:\program files\beldaria\infobank\" & collectiontarget & "\" & oldtopicname
+            tempfolder = infobankfolder & "/" & collectiontarget & "/" & oldtopicname
 
             Directory.Move(tempfolder, newtopicfolder)
             ' Writes the topic list from the list box, which already holds the new name, so the
@@ -852,7 +852,7 @@ Public Class Main
     Private Sub collectionsave()
 
         ' save the collection list
-        Dim fs_collection As New FileStream("c:\Program files\Beldaria\infobank\collectionlist.txt", FileMode.Create)
+        Dim fs_collection As New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Create)
         Dim sselect As Object
         Dim swriter_topics As New StreamWriter(fs_collection)
 
@@ -979,7 +979,7 @@ Public Class Main
 
 
         ' read collection .........
-        Dim fs_collectionr As New FileStream("c:\Program files\Beldaria\infobank\collectionlist.txt", FileMode.Open)
+        Dim fs_collectionr As New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Open)
         Dim sr_newitems As New StreamReader(fs_collectionr)
         Dim item_Renamed As Object
         item_Renamed = sr_newitems.ReadLine
@@ -1015,7 +1015,7 @@ Public Class Main
     Private Sub readcardregister()
 
         'read binary registers of cards
-        Dim fs_cdset As New FileStream("c:\Program files\Beldaria\infobank\regcardlist.bin", FileMode.Open)
+        Dim fs_cdset As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.Open)
         Dim sr_cdset As New BinaryFormatter
         restoredcdregister = CType(sr_cdset.Deserialize(fs_cdset), ArrayList)
         fs_cdset.Close()
@@ -1123,7 +1123,7 @@ Public Class Main
         Dim formatter As BinaryFormatter
         Dim changed As ArrayList = New ArrayList()
         Dim sets As ArrayList = New ArrayList()
-        Dim fs_cdset As New FileStream("c:\Program files\Beldaria\infobank\regcardlist.bin", FileMode.Open)
+        Dim fs_cdset As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.Open)
         formatter = New BinaryFormatter
         sets = CType(formatter.Deserialize(fs_cdset), ArrayList)
         fs_cdset.Close()
@@ -1140,7 +1140,7 @@ Public Class Main
 
         Next item
 
-        cardfile = "c:\Program files\Beldaria\infobank\regcardlist.bin"
+        cardfile = infobankfolder & "/regcardlist.bin"
         cardupdatefile = New FileStream(cardfile, FileMode.Create)
         formatter.Serialize(cardupdatefile, changed)
         cardupdatefile.Close()
@@ -1148,7 +1148,7 @@ Public Class Main
         ' editor is left.
         removedcard = 1
         Dim removedcf As StreamWriter
-        removedcf = File.CreateText("c:\Program files\Beldaria\infobank\cardremoved.txt")
+        removedcf = File.CreateText(infobankfolder & "/cardremoved.txt")
         removedcf.WriteLine(removedcard)
         removedcf.Close()
 
@@ -1160,7 +1160,7 @@ Public Class Main
 
         'This module is not in use at the moment
         Dim sw As StreamReader
-        sw = File.OpenText("c:\Program files\Beldaria\infobank\cardremoved.txt")
+        sw = File.OpenText(infobankfolder & "/cardremoved.txt")
         removedcard = sw.ReadLine
         sw.Close()
 
@@ -1176,7 +1176,7 @@ Public Class Main
         removedcard = 0
         Dim removedcf As StreamWriter
 
-        removedcf = File.CreateText("c:\Program files\Beldaria\infobank\cardremoved.txt")
+        removedcf = File.CreateText(infobankfolder & "/cardremoved.txt")
         removedcf.WriteLine(removedcard)
         removedcf.Close()
 
@@ -1187,7 +1187,7 @@ Public Class Main
     Private Sub checkeditorusage()
         ' This module is not in use at the moment
         Dim sw As StreamReader
-        sw = File.OpenText("c:\Program files\Beldaria\infobank\editorusage.txt")
+        sw = File.OpenText(infobankfolder & "/editorusage.txt")
         editorusage = sw.ReadLine
         sw.Close()
 
@@ -1199,7 +1199,7 @@ Public Class Main
         ' This module is not in use at the moment
         editorusage = 1
         Dim editoru As StreamWriter
-        editoru = File.CreateText("c:\Program files\Beldaria\infobank\editorusage.txt")
+        editoru = File.CreateText(infobankfolder & "/editorusage.txt")
         editoru.WriteLine(editorusage)
         editoru.Close()
 
@@ -1211,7 +1211,7 @@ Public Class Main
     Private Sub resetcardedited()
         cardedited = 0
         Dim editoru As StreamWriter
-        editoru = File.CreateText("c:\Program files\Beldaria\infobank\cardedited.txt")
+        editoru = File.CreateText(infobankfolder & "/cardedited.txt")
         editoru.WriteLine(editorusage)
         editoru.Close()
 
@@ -1277,7 +1277,7 @@ Public Class Main
         Dim sets As ArrayList = New ArrayList()
         Dim newtitle As String
         newtitle = selectedcardtitle
-        Dim fs_cdset As New FileStream("c:\Program files\Beldaria\infobank\regcardlist.bin", FileMode.Open)
+        Dim fs_cdset As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.Open)
         formatter = New BinaryFormatter
         sets = CType(formatter.Deserialize(fs_cdset), ArrayList)
         fs_cdset.Close()
@@ -1298,7 +1298,7 @@ Public Class Main
         Next item
 
 
-        cardfile = "c:\Program files\Beldaria\infobank\regcardlist.bin"
+        cardfile = infobankfolder & "/regcardlist.bin"
         cardupdatefile = New FileStream(cardfile, _
         FileMode.Create)
         formatter.Serialize(cardupdatefile, changed)
@@ -1306,7 +1306,7 @@ Public Class Main
 
         removedcard = 1
         Dim removedcf As StreamWriter
-        removedcf = File.CreateText("c:\Program files\Beldaria\infobank\cardremoved.txt")
+        removedcf = File.CreateText(infobankfolder & "/cardremoved.txt")
         removedcf.WriteLine(removedcard)
         removedcf.Close()
 
@@ -1319,7 +1319,7 @@ Public Class Main
         ' 0 means the name is free. 1 means a duplicate was found and the user has been asked
         ' again, and the new answer is checked on the caller's next pass.
         temptitlexit = 0
-        Dim fs_titles As New FileStream("c:\Program files\Beldaria\infobank\titlelist.txt", FileMode.Open)
+        Dim fs_titles As New FileStream(infobankfolder & "/titlelist.txt", FileMode.Open)
         Dim extittle As Integer
         Dim sr_titles As New StreamReader(fs_titles)
         Do While sr_titles.Peek() <> -1
@@ -1346,7 +1346,7 @@ Public Class Main
 
 
         topictarget = deletedtopictarget
-        cardlocation = collectionlocation & "\" & topictarget
+        cardlocation = collectionlocation & "/" & topictarget
         m_list.Items.Clear()
         readcardregister()
 
@@ -1429,7 +1429,7 @@ Public Class Main
         ' This module is not in use at the moment
         editorusage = 0 ' Adding card
         Dim editoru As StreamWriter
-        editoru = File.CreateText("c:\Program files\Beldaria\infobank\editorusage.txt")
+        editoru = File.CreateText(infobankfolder & "/editorusage.txt")
         editoru.WriteLine(editorusage)
         editoru.Close()
 
@@ -1448,7 +1448,7 @@ Public Class Main
         updateflag = 1
 
         Dim updateregisters As StreamWriter
-        updateregisters = File.CreateText("c:\Program files\Beldaria\infobank\" & "coll_delete.txt")
+        updateregisters = File.CreateText(infobankfolder & "/" & "coll_delete.txt")
 
         updateregisters.WriteLine(updateflag)
         updateregisters.Close()
@@ -1468,7 +1468,7 @@ Public Class Main
         Dim formatter As BinaryFormatter
         Dim changed As ArrayList = New ArrayList()
         Dim sets As ArrayList = New ArrayList()
-        Dim fs_cdset As New FileStream("c:\Program files\Beldaria\infobank\regcardlist.bin", FileMode.Open)
+        Dim fs_cdset As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.Open)
         formatter = New BinaryFormatter
         sets = CType(formatter.Deserialize(fs_cdset), ArrayList)
         fs_cdset.Close()
@@ -1487,14 +1487,14 @@ Public Class Main
         Next item
 
 
-        cardfile = "c:\Program files\Beldaria\infobank\regcardlist.bin"
+        cardfile = infobankfolder & "/regcardlist.bin"
         cardupdatefile = New FileStream(cardfile, FileMode.Create)
         formatter.Serialize(cardupdatefile, changed)
         cardupdatefile.Close()
 
         removedcard = 1
         Dim removedcf As StreamWriter
-        removedcf = File.CreateText("c:\Program files\Beldaria\infobank\cardremoved.txt")
+        removedcf = File.CreateText(infobankfolder & "/cardremoved.txt")
         removedcf.WriteLine(removedcard)
         removedcf.Close()
 
@@ -1540,7 +1540,7 @@ Public Class Main
         Dim formatter As BinaryFormatter
         Dim changed As ArrayList = New ArrayList()
         Dim sets As ArrayList = New ArrayList()
-        Dim fs_cdset As New FileStream("c:\Program files\Beldaria\infobank\regcardlist.bin", FileMode.Open)
+        Dim fs_cdset As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.Open)
         formatter = New BinaryFormatter
         sets = CType(formatter.Deserialize(fs_cdset), ArrayList)
         fs_cdset.Close()
@@ -1556,13 +1556,13 @@ Public Class Main
 
         Next item
 
-        cardtopic = "c:\Program files\Beldaria\infobank\regcardlist.bin"
+        cardtopic = infobankfolder & "/regcardlist.bin"
         cardupdatefile = New FileStream(cardtopic, FileMode.Create)
         formatter.Serialize(cardupdatefile, changed)
         cardupdatefile.Close()
         removedcard = 1
         Dim removedcf As StreamWriter
-        removedcf = File.CreateText("c:\Program files\Beldaria\infobank\cardremoved.txt")
+        removedcf = File.CreateText(infobankfolder & "/cardremoved.txt")
         removedcf.WriteLine(removedcard)
         removedcf.Close()
 
@@ -1578,7 +1578,7 @@ Public Class Main
     Private Sub checkcollectionname()
 
         temptitlexit = 0
-        Dim fs_titles As New FileStream("c:\Program files\Beldaria\infobank\collectionlist.txt", FileMode.Open)
+        Dim fs_titles As New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Open)
         Dim extittle As Integer
         Dim sr_titles As New StreamReader(fs_titles)
         Do While sr_titles.Peek() <> -1
@@ -1606,7 +1606,7 @@ Public Class Main
         Dim formatter As BinaryFormatter
         Dim changed As ArrayList = New ArrayList()
         Dim sets As ArrayList = New ArrayList()
-        Dim fs_cdset As New FileStream("c:\Program files\Beldaria\infobank\regcardlist.bin", FileMode.Open)
+        Dim fs_cdset As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.Open)
         formatter = New BinaryFormatter
         sets = CType(formatter.Deserialize(fs_cdset), ArrayList)
         fs_cdset.Close()
@@ -1628,7 +1628,7 @@ Public Class Main
             End If
         Next item
 
-        cardfile = "c:\Program files\Beldaria\infobank\regcardlist.bin"
+        cardfile = infobankfolder & "/regcardlist.bin"
         cardupdatefile = New FileStream(cardfile, FileMode.Create)
         formatter.Serialize(cardupdatefile, changed)
         cardupdatefile.Close()
@@ -1669,7 +1669,7 @@ Public Class Main
         Dim storename As FileStream
         Dim topicfilename As Object
         ' Example: collection Recipes gives Recipes\RecipesTopic.txt inside the data folder.
-        topicfilename = "c:\program files\Beldaria\infobank\" & collectiontarget & "\" & collectiontarget & "Topic.txt"
+        topicfilename = infobankfolder & "/" & collectiontarget & "/" & collectiontarget & "Topic.txt"
         storename = New FileStream(topicfilename, FileMode.Create)
         Dim write_name As New StreamWriter(storename)
 
@@ -1693,7 +1693,7 @@ Public Class Main
         Dim formatter As BinaryFormatter
         Dim changed As ArrayList = New ArrayList()
         Dim sets As ArrayList = New ArrayList()
-        Dim fs_cdset As New FileStream("c:\Program files\Beldaria\infobank\regcardlist.bin", FileMode.Open)
+        Dim fs_cdset As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.Open)
         formatter = New BinaryFormatter
         sets = CType(formatter.Deserialize(fs_cdset), ArrayList)
         fs_cdset.Close()
@@ -1712,7 +1712,7 @@ Public Class Main
         Next item
 
 
-        cardfile = "c:\Program files\Beldaria\infobank\regcardlist.bin"
+        cardfile = infobankfolder & "/regcardlist.bin"
         cardupdatefile = New FileStream(cardfile, FileMode.Create)
         formatter.Serialize(cardupdatefile, changed)
         cardupdatefile.Close()
@@ -1904,7 +1904,7 @@ Public Class Main
             cdnumb = CType(stringnum, Integer)
             ' Card files are named only by their number inside the topic folder. For example,
             ' topic folder Soups and number 12 give Soups\12.
-            cardfilename = cardlocation & "\" & stringnum
+            cardfilename = cardlocation & "/" & stringnum
 
             Maincard.Clear()
             Statelabel.Text = "Card in the topic- " & topictarget

@@ -24,13 +24,13 @@ Public Class Videos
     End Sub
 
     Private Sub Playadd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Playadd.Click
-        ' Setting URL replaces whichever clip is loaded, and both clips must sit in this fixed
+        ' Setting URL replaces whichever clip is loaded, and both clips must sit in the
         ' installation folder.
-        AxWindowsMediaPlayer1.URL = "C:\Program Files\beldaria\infobank\cardaddsession.wmv"
+        AxWindowsMediaPlayer1.URL = infobankfolder & "/cardaddsession.wmv"
     End Sub
 
     Private Sub Playedit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Playedit.Click
-        AxWindowsMediaPlayer1.URL = "C:\Program Files\beldaria\infobank\cardeditsession.wmv"
+        AxWindowsMediaPlayer1.URL = infobankfolder & "/cardeditsession.wmv"
     End Sub
 
     Private Sub btstop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btstop.Click

@@ -19,7 +19,7 @@ Public Class form1
     Private editorusage As String
     Dim topic_collection_filename As String
     Private newtopiccheck As Boolean
-    Private s As New FileStream("c:\Program files\Beldaria\infobank\regcardlist.bin", FileMode.OpenOrCreate)
+    Private s As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.OpenOrCreate)
     Private tal As Integer
     Private newcollectiontag As Integer
     Private fileready As Boolean = True
@@ -47,7 +47,7 @@ Public Class form1
     End Sub
 
     Private Sub Mycard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim openfile As StreamReader = File.OpenText("c:\Program files\Beldaria\infobank\cdnumber.txt")
+        Dim openfile As StreamReader = File.OpenText(infobankfolder & "/cdnumber.txt")
         startcount = openfile.ReadLine()
         openfile.Close()
         If startcount = 1 Then
@@ -58,6 +58,7 @@ Public Class form1
         If startcount = 1 And Legal.acceptlicense = False Then
             Close()
         End If
+        Call registrationaction()
         newtopiccheck = True
         Call collectionread()
         cardaddition = 0
@@ -88,7 +89,7 @@ Public Class form1
             Dim mycard As New Card()
             Dim openreader As StreamReader
             Try
-                openreader = File.OpenText("c:\Program files\Beldaria\infobank\cdnumber.txt")
+                openreader = File.OpenText(infobankfolder & "/cdnumber.txt")
             Catch
                 MessageBox.Show("I cannot find the cardnumber")
                 If Not openreader Is Nothing Then openreader.Close()
@@ -98,11 +99,11 @@ Public Class form1
             openreader.Close()
             tal = mycard.cdnumber
             Dim myfolderinfo, myinfo As String
-            myinfo = "c:\Program files\Beldaria\infobank\" & bxcollection.Text & "\" & cmtopic.Text & "\" & tal.ToString
-            myfolderinfo = "c:\Program files\Beldaria\infobank\" & bxcollection.Text
+            myinfo = infobankfolder & "/" & bxcollection.Text & "/" & cmtopic.Text & "/" & tal.ToString
+            myfolderinfo = infobankfolder & "/" & bxcollection.Text
             Dim myfileexist As FileStream
             Try
-                myfileexist = New FileStream("c:\Program files\Beldaria\infobank\titlelist.txt", FileMode.Open)
+                myfileexist = New FileStream(infobankfolder & "/titlelist.txt", FileMode.Open)
             Catch ex As System.Exception
                 MessageBox.Show("I cannot find the list of titles")
                 If Not myfileexist Is Nothing Then myfileexist.Close()
@@ -152,7 +153,7 @@ Public Class form1
             cardlist.Add(mycard)
             Dim cardnumber As Integer = mycard.cdnumber + 1
             Dim writecardnumber As StreamWriter
-            writecardnumber = File.CreateText("c:\Program files\Beldaria\infobank\cdnumber.txt")
+            writecardnumber = File.CreateText(infobankfolder & "/cdnumber.txt")
             writecardnumber.WriteLine(cardnumber)
             writecardnumber.Close()
             bxcontent.Clear()
@@ -161,7 +162,7 @@ Public Class form1
     End Sub
 
     Private Sub writecardlist()
-        Dim recordname As String = "c:\Program files\Beldaria\infobank\regcardlist.bin"
+        Dim recordname As String = infobankfolder & "/regcardlist.bin"
 
         Dim myfile As New FileStream(recordname, FileMode.Create)
 
@@ -191,7 +192,7 @@ Public Class form1
 
                 Dim myfileexist2 As FileStream
                 Try
-                    myfileexist2 = New FileStream("c:\Program files\Beldaria\infobank\collectionlist.txt", FileMode.Open)
+                    myfileexist2 = New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Open)
                 Catch ex As System.Exception
                     MessageBox.Show("I cannot find the list of titles")
                     If Not myfileexist2 Is Nothing Then myfileexist2.Close()
@@ -214,13 +215,13 @@ Public Class form1
                     Exit Sub
                 End If
 
-                Dim myfileexist3 As New FileStream("c:\Program files\Beldaria\infobank\collectionlist.txt", FileMode.Append)
+                Dim myfileexist3 As New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Append)
                 Dim writecolllist As New StreamWriter(myfileexist3)
                 writecolllist.WriteLine(addingcollect)
 
                 writecolllist.Close()
                 myfileexist3.Close()
-                Dim myfolderinfo As String = "c:\Program files\Beldaria\infobank\" & addingcollect
+                Dim myfolderinfo As String = infobankfolder & "/" & addingcollect
                 Try
                     System.IO.Directory.CreateDirectory(myfolderinfo)
                     newcollectiontag = 1
@@ -250,7 +251,7 @@ Public Class form1
     End Sub
 
     Private Sub collectionsave()
-        Dim collectionfile As New FileStream("c:\Program files\Beldaria\infobank\collectionlist.txt", FileMode.Create)
+        Dim collectionfile As New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Create)
         Dim savecollist As New StreamWriter(collectionfile)
         Dim collectionvalue As Object
         For Each collectionvalue In bxcollection.Items()
@@ -266,7 +267,7 @@ Public Class form1
 
         Dim mycollectionfile As FileStream
         Try
-            mycollectionfile = New FileStream("c:\Program files\Beldaria\infobank\collectionlist.txt", FileMode.Open)
+            mycollectionfile = New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Open)
         Catch ex As System.Exception
             Exit Sub
 
@@ -315,7 +316,7 @@ Public Class form1
                 ' Adding new topics to "generallist.txt"
                 Dim myfileexist2 As FileStream
                 Try
-                    myfileexist2 = New FileStream("c:\Program files\Beldaria\infobank\generallist.txt", FileMode.Open)
+                    myfileexist2 = New FileStream(infobankfolder & "/generallist.txt", FileMode.Open)
                 Catch ex As System.Exception
                     MessageBox.Show("I cannot find the list of titles")
                     If Not myfileexist2 Is Nothing Then myfileexist2.Close()
@@ -338,7 +339,7 @@ Public Class form1
                     addingtopic = addingtopic & "_" & bxcollection.SelectedItem
 
                 Else
-                    Dim myfileexist3 As New FileStream("c:\Program files\Beldaria\infobank\generallist.txt", FileMode.Append)
+                    Dim myfileexist3 As New FileStream(infobankfolder & "/generallist.txt", FileMode.Append)
                     Dim writecolllist As New StreamWriter(myfileexist3)
                     writecolllist.WriteLine(addingtopic)
                     writecolllist.Close()
@@ -347,7 +348,7 @@ Public Class form1
                 If cmtopic.Items.Contains(addingtopic) = False Then
 
                     rank = cmtopic.Items.Add(addingtopic)
-                    Dim mytopic As String = "c:\Program files\Beldaria\infobank\" & bxcollection.Text & "\" & addingtopic
+                    Dim mytopic As String = infobankfolder & "/" & bxcollection.Text & "/" & addingtopic
                     Try
                         System.IO.Directory.CreateDirectory(mytopic)
                     Catch ex As System.Exception
@@ -378,7 +379,7 @@ Public Class form1
     End Sub
 
     Private Sub topicsave()
-        Me.topic_collection_filename = "c:\Program files\Beldaria\infobank\" & bxcollection.Text & "\" & bxcollection.Text & "Topic.txt"
+        Me.topic_collection_filename = infobankfolder & "/" & bxcollection.Text & "/" & bxcollection.Text & "Topic.txt"
         Dim topic_collection_file As FileStream
         Try
             topic_collection_file = New FileStream(topic_collection_filename, FileMode.Create)
@@ -409,18 +410,18 @@ Public Class form1
     Private Sub topicread()
         Dim mybxcollection As String = bxcollection.SelectedItem
 
-        Me.topic_collection_filename = "c:\Program files\Beldaria\infobank\" & mybxcollection & "\" & mybxcollection & "Topic.txt"
+        Me.topic_collection_filename = infobankfolder & "/" & mybxcollection & "/" & mybxcollection & "Topic.txt"
         Dim mytopicfile As FileStream
         If newcollectiontag = 0 Then
             Try
                 mytopicfile = New FileStream(topic_collection_filename, FileMode.Open)
             Catch
-                mytopicfile = New FileStream("c:\Program files\Beldaria\infobank\Empty.txt", FileMode.Open)
+                mytopicfile = New FileStream(infobankfolder & "/Empty.txt", FileMode.Open)
             Finally
             End Try
 
         Else
-            mytopicfile = New FileStream("c:\Program files\Beldaria\infobank\Empty.txt", FileMode.Open)
+            mytopicfile = New FileStream(infobankfolder & "/Empty.txt", FileMode.Open)
         End If
         Dim myreadlist As New StreamReader(mytopicfile)
         newcollectiontag = 0
@@ -468,19 +469,19 @@ Public Class form1
         End If
     End Sub
     Private Sub checkcardremoved()
-        Dim openfile As StreamReader = File.OpenText("c:\Program files\Beldaria\infobank\cardremoved.txt")
+        Dim openfile As StreamReader = File.OpenText(infobankfolder & "/cardremoved.txt")
         removedcard = openfile.ReadLine()
         openfile.Close()
     End Sub
     Private Sub resetsetcardremoval()
         removedcard = 0
         Dim settingcardremoved As StreamWriter
-        settingcardremoved = File.CreateText("c:\Program files\Beldaria\infobank\cardremoved.txt")
+        settingcardremoved = File.CreateText(infobankfolder & "/cardremoved.txt")
         settingcardremoved.WriteLine(removedcard)
         settingcardremoved.Close()
     End Sub
     Private Sub checkeditorusage()
-        Dim openfile As StreamReader = File.OpenText("c:\Program files\Beldaria\infobank\editorusage.txt")
+        Dim openfile As StreamReader = File.OpenText(infobankfolder & "/editorusage.txt")
         editorusage = openfile.ReadLine()
         openfile.Close()
     End Sub
@@ -488,19 +489,19 @@ Public Class form1
     Private Sub reseteditorusage()
         editorusage = 0
         Dim reseteditor As StreamWriter
-        reseteditor = File.CreateText("c:\Program files\Beldaria\infobank\editorusage.txt")
+        reseteditor = File.CreateText(infobankfolder & "/editorusage.txt")
         reseteditor.WriteLine(editorusage)
         reseteditor.Close()
     End Sub
     Private Sub resetcardadd()
         cardaddition = 0
         Dim setcardaddition As StreamWriter
-        setcardaddition = File.CreateText("c:\Program files\Beldaria\infobank\cardadd.txt")
+        setcardaddition = File.CreateText(infobankfolder & "/cardadd.txt")
         setcardaddition.WriteLine(cardaddition)
         setcardaddition.Close()
     End Sub
     Public Sub writetitlelist()
-        Dim myfileexist3 As New FileStream("c:\Program files\Beldaria\infobank\titlelist.txt", FileMode.Append)
+        Dim myfileexist3 As New FileStream(infobankfolder & "/titlelist.txt", FileMode.Append)
         Dim writecolllist As New StreamWriter(myfileexist3)
         writecolllist.WriteLine(tbtitle.Text)
         writecolllist.Close()
@@ -510,7 +511,7 @@ Public Class form1
     Private Sub returningeditor()
         Call checkeditorusage()
         If editorusage = 1 Then
-            Dim myfile As New FileStream("c:\Program files\Beldaria\infobank\regcardlist.bin", FileMode.Open)
+            Dim myfile As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.Open)
             Dim formatter As New BinaryFormatter()
             Try
                 cardlist = formatter.Deserialize(myfile)
@@ -529,7 +530,7 @@ Public Class form1
         End If
     End Sub
     Private Sub delcolledtioncheck()
-        Dim openfile As StreamReader = File.OpenText("c:\Program files\Beldaria\infobank\coll_delete.txt")
+        Dim openfile As StreamReader = File.OpenText(infobankfolder & "/coll_delete.txt")
         coldeletion = openfile.ReadLine()
         openfile.Close()
     End Sub
@@ -540,7 +541,7 @@ Public Class form1
         Call collectionsave()
         coldeletion = 0
         Dim colldelete As StreamWriter
-        colldelete = File.CreateText("c:\Program files\Beldaria\infobank\coll_delete.txt")
+        colldelete = File.CreateText(infobankfolder & "/coll_delete.txt")
         colldelete.WriteLine(coldeletion)
         colldelete.Close()
     End Sub
@@ -548,7 +549,7 @@ Public Class form1
     Private Sub seteditorussage()
         Dim seteditor As StreamWriter
         editorusage = 1
-        seteditor = File.CreateText("c:\Program files\Beldaria\infobank\editorusage.txt")
+        seteditor = File.CreateText(infobankfolder & "/editorusage.txt")
         seteditor.WriteLine(editorusage)
         seteditor.Close()
     End Sub
@@ -578,20 +579,20 @@ Public Class form1
             MessageBox.Show("Purchase a registration key at beldaria.example")
             Exit Sub
         End If
-        Dim regist As StreamWriter = File.CreateText("c:\Program files\Beldaria\infobank\regist.txt")
+        Dim regist As StreamWriter = File.CreateText(infobankfolder & "/regist.txt")
         regist.WriteLine(myregistration)
         regist.Close()
 
 
     End Sub
     Private Sub readregister()
-        Dim myvalue As StreamReader = File.OpenText("c:\Program files\Beldaria\infobank\editorno.txt")
+        Dim myvalue As StreamReader = File.OpenText(infobankfolder & "/editorno.txt")
         temmyvalue = myvalue.ReadLine
         myvalue.Close()
     End Sub
     Private Sub checktopicfile()
-        Dim myfolderinfo As String = "c:\Program files\Beldaria\infobank\" & bxcollection.Text
-        Dim myfolder As String = "c:\Program files\Beldaria\infobank\" & bxcollection.Text & "\" & cmtopic.Text
+        Dim myfolderinfo As String = infobankfolder & "/" & bxcollection.Text
+        Dim myfolder As String = infobankfolder & "/" & bxcollection.Text & "/" & cmtopic.Text
 
         If System.IO.Directory.Exists(myfolderinfo) Then
             fileready = True
@@ -897,7 +898,7 @@ Public Class form1
         Dim myreg As String
         Dim myvalue As StreamReader
         Try
-            myvalue = File.OpenText("c:\Program files\Beldaria\infobank\regist.txt")
+            myvalue = File.OpenText(infobankfolder & "/regist.txt")
         Catch ex As System.Exception
             MessageBox.Show("Fail registration")
         Finally
@@ -907,7 +908,7 @@ Public Class form1
         myvalue.Close()
         If myreg = "XXX-XX-XX-x" Then Exit Sub
         Try
-            Dim myvaluedate As StreamReader = File.OpenText("c:\Program files\Beldaria\infobank\markt.txt")
+            Dim myvaluedate As StreamReader = File.OpenText(infobankfolder & "/markt.txt")
             Putdatein = myvaluedate.ReadLine()
             myvaluedate.Close()
 

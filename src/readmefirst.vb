@@ -13,7 +13,7 @@ Public Class readmefirst
     Private Sub readmefirst_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' LoadFile throws if the file is missing or not RTF; otherwise it replaces the placeholder
         ' text.
-        RThowto.LoadFile("C:\PROGRAM FILES\BELDARIA\infobank\User_guide.rtf")
+        RThowto.LoadFile(infobankfolder & "/User_guide.rtf")
     End Sub
 
     Private Sub btcloseme_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btcloseme.Click
