@@ -112,7 +112,7 @@ Public Class Main
 
                     cardedited = 0
                     m_list.BackColor = Color.Beige
-                    Maincard.SaveFile(cardfilename)
+                    Maincard.SaveFile(cardfilename, RichTextBoxStreamType.RichText)
                     Maincard.Clear()
                     resetsetcardremoval()
                     Me.Visible = False
@@ -522,7 +522,7 @@ Public Class Main
             Else
                 ' Saves as rich text to the selected card's file. The print copy is not reloaded
                 ' here.
-                Maincard.SaveFile(cardfilename)
+                Maincard.SaveFile(cardfilename, RichTextBoxStreamType.RichText)
                 cardedited = 0
 
             End If
@@ -1236,7 +1236,7 @@ Public Class Main
 
         If response = DialogResult.Yes Then
 
-            Maincard.SaveFile(cardfilename)
+            Maincard.SaveFile(cardfilename, RichTextBoxStreamType.RichText)
 
         Else
 
@@ -1780,7 +1780,7 @@ Public Class Main
 
                 cardedited = 0
                 resetcardedited()
-                Maincard.SaveFile(cardfilename)
+                Maincard.SaveFile(cardfilename, RichTextBoxStreamType.RichText)
                 ' Reloads the print copy from the file just saved, so the printout includes the
                 ' edits.
                 richTextBoxEx1.LoadFile(cardfilename)

@@ -56,7 +56,8 @@ Public Class form1
 
         End If
         If startcount = 1 And Legal.acceptlicense = False Then
-            Close()
+            BeginInvoke(New MethodInvoker(AddressOf Close))
+            Exit Sub
         End If
         Call registrationaction()
         newtopiccheck = True
@@ -139,7 +140,7 @@ Public Class form1
             Call returningeditor()
             Call reseteditorusage()
             Try
-                bxcontent.SaveFile(myinfo)
+                bxcontent.SaveFile(myinfo, RichTextBoxStreamType.RichText)
             Catch exception As System.Exception
                 MessageBox.Show("Fail. You need to create topics and collection by using the drop down menus. Try again or click quit to Exit")
                 Exit Sub
