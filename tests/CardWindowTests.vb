@@ -18,4 +18,151 @@ Public Class CardWindowTests
         Assert.Equal("", window.bxcontent.Text)
         window.Close()
     End Sub
+
+    <Fact>
+    Public Sub NewCollectionMakesItsFolderAndListsIt()
+        Dim folder As String = Install()
+        Seed("Recipes", "Soups")
+        Dim window As form1 = Started()
+        Answer("OK", "Travel")
+        window.bxcollection.SelectedItem = "z <Add new collection>"
+        Assert.True(Directory.Exists(folder & "/Travel"))
+        Assert.Equal({"Recipes", "Travel"}, File.ReadAllLines(folder & "/collectionlist.txt"))
+        Assert.Equal("Travel", window.bxcollection.Text)
+        Assert.Equal({"z <Add new topic>"}, window.cmtopic.Items.Cast(Of String)())
+        Answer("OK", "Recipes")
+        Answer("OK")
+        window.bxcollection.SelectedItem = "z <Add new collection>"
+        Assert.EndsWith("You already have a topic of a collection with this name. Choose a new collection name or create a new collection.", Prompts.Last())
+        Assert.Equal({"Recipes", "Travel"}, File.ReadAllLines(folder & "/collectionlist.txt"))
+        window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub NewTopicMakesItsFolderAndLists()
+        Dim folder As String = Install()
+        Seed("Recipes", "Soups")
+        Seed("Travel")
+        Dim window As form1 = Started()
+        window.bxcollection.SelectedItem = "Travel"
+        Answer("OK", "Islands")
+        window.cmtopic.SelectedItem = "z <Add new topic>"
+        Assert.True(Directory.Exists(folder & "/Travel/Islands"))
+        Assert.Equal({"Islands"}, File.ReadAllLines(folder & "/Travel/TravelTopic.txt"))
+        Assert.Equal({"Soups", "Islands"}, File.ReadAllLines(folder & "/generallist.txt"))
+        Assert.Equal("Islands", window.cmtopic.Text)
+        Answer("OK", "Soups")
+        window.cmtopic.SelectedItem = "z <Add new topic>"
+        Assert.True(Directory.Exists(folder & "/Travel/Soups_Travel"))
+        Assert.Equal("Soups_Travel", window.cmtopic.Text)
+        window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ChoosingACollectionLoadsItsTopics()
+        Install()
+        Seed("Recipes", "Soups", "Cakes")
+        Seed("Travel", "Islands")
+        Dim window As form1 = Started()
+        window.bxcollection.SelectedItem = "Recipes"
+        Assert.Equal({"Cakes", "Soups", "z <Add new topic>"}, window.cmtopic.Items.Cast(Of String)())
+        window.bxcollection.SelectedItem = "Travel"
+        Assert.Equal({"Islands", "z <Add new topic>"}, window.cmtopic.Items.Cast(Of String)())
+        Assert.Empty(Prompts)
+        window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AddCardRefusesMissingPartsAndAsksForANewTitle()
+        Dim folder As String = Install()
+        Seed("Recipes", "Soups")
+        Dim window As form1 = Started()
+        Dim refusals As New Dictionary(Of String, Action) From {
+            {"Add some content to the card", Sub() window.bxcontent.Text = ""},
+            {"You need to include a Title to this card", Sub() window.tbtitle.Text = ""},
+            {"You need to include a the source of the information in the card", Sub() window.tbsource.Text = ""},
+            {"You need to select or add a Topic of the information in the card", Sub() window.cmtopic.SelectedIndex = -1}}
+        For Each refusal In refusals
+            Fill(window, "Recipes", "Soups", "Leek soup", "Grandmother", "Leeks.")
+            refusal.Value.Invoke()
+            Answer("OK")
+            Click(window.ToolBar1, window.tbradd)
+            Assert.EndsWith(refusal.Key, Prompts.Last())
+        Next
+        Assert.Equal("2", File.ReadAllText(folder & "/cdnumber.txt").Trim())
+        Fill(window, "Recipes", "Soups", "Leek soup", "Grandmother", "Leeks.")
+        Click(window.ToolBar1, window.tbradd)
+        Fill(window, "Recipes", "Soups", "Leek soup", "Aunt", "Leeks again.")
+        Answer("Yes")
+        Answer("OK", "Leek soup 2")
+        Click(window.ToolBar1, window.tbradd)
+        Assert.EndsWith("This title already exists. Do you want to change it?", Prompts(Prompts.Count - 2))
+        Assert.Equal({"Leek soup", "Leek soup 2"}, File.ReadAllLines(folder & "/titlelist.txt"))
+        Assert.True(File.Exists(folder & "/Recipes/Soups/3"))
+        window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ClearTheCardAfterYes()
+        Install()
+        Dim window As form1 = Started()
+        window.tbtitle.Text = "Leek soup"
+        window.tbsource.Text = "Aunt"
+        window.bxcontent.Text = "Leeks."
+        Answer("No")
+        Click(window.ToolBar1, window.tbrclear)
+        Assert.Equal("Leeks.", window.bxcontent.Text)
+        Answer("Yes")
+        Click(window.ToolBar1, window.tbrclear)
+        Assert.Equal({"", "", ""}, {window.bxcontent.Text, window.tbsource.Text, window.tbtitle.Text})
+        window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DeleteTopicTakesItOffTheList()
+        Install()
+        Seed("Recipes", "Soups", "Cakes")
+        Dim window As form1 = Started()
+        window.bxcollection.SelectedItem = "Recipes"
+        window.cmtopic.SelectedItem = "Soups"
+        Answer("Yes")
+        Click(window.ToolBar1, window.tbrdeletetopic)
+        Assert.Equal({"Cakes", "z <Add new topic>"}, window.cmtopic.Items.Cast(Of String)())
+        window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub FormattingColoursBoldFontsAndEditMenu()
+        Install()
+        Dim window As form1 = Started()
+        Dim card As RichTextBox = window.bxcontent
+        card.Text = "one two"
+        card.Select(0, 3)
+        Click(window.ToolBar1, window.colorfont)
+        Assert.Equal(Color.Red.ToArgb(), card.SelectionColor.ToArgb())
+        Click(window.ToolBar1, window.bluefont)
+        Assert.Equal(Color.Blue.ToArgb(), card.SelectionColor.ToArgb())
+        Click(window.ToolBar1, window.Boldfont)
+        Assert.True(card.SelectionFont.Bold)
+        window.mnsize16.PerformClick()
+        Assert.Equal(16.0F, card.SelectionFont.Size)
+        window.mnsize12.PerformClick()
+        Assert.Equal(12.0F, card.SelectionFont.Size)
+        window.mnsize14.PerformClick()
+        Assert.Equal(14.0F, card.SelectionFont.Size)
+        Answer("OK")
+        window.Mntype.PerformClick()
+        Assert.Equal(14.0F, card.SelectionFont.Size)
+        window.ctcopy.PerformClick()
+        card.Select(7, 0)
+        window.ctpaste.PerformClick()
+        Assert.Equal("one twoone", card.Text)
+        card.Select(0, 4)
+        window.ctcut.PerformClick()
+        Assert.Equal("twoone", card.Text)
+        window.ctundo.PerformClick()
+        Assert.Equal("one twoone", card.Text)
+        Assert.Equal({"Font: "}, Prompts.Select(Function(p) p.Substring(0, p.IndexOf(": ") + 2)))
+        window.Close()
+    End Sub
 End Class

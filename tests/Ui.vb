@@ -105,11 +105,12 @@ Public Module Ui
     Public Sub Seed(ByVal collection As String, ParamArray ByVal topics() As String)
         Dim folder As String = Installation.infobankfolder
         File.AppendAllText(folder & "/collectionlist.txt", collection & vbCrLf)
+        Directory.CreateDirectory(folder & "/" & collection)
         For Each topic As String In topics
             Directory.CreateDirectory(folder & "/" & collection & "/" & topic)
             File.AppendAllText(folder & "/generallist.txt", topic & vbCrLf)
         Next
-        File.WriteAllLines(folder & "/" & collection & "/" & collection & "Topic.txt", topics)
+        If topics.Length > 0 Then File.WriteAllLines(folder & "/" & collection & "/" & collection & "Topic.txt", topics)
     End Sub
 
     ''' <summary>Chooses a collection and topic in the card window and fills the card.</summary>
