@@ -1966,13 +1966,13 @@ Public Class Main
 #Region " Links"
 
     ''' <summary>
-    ''' The link text goes to the shell, which opens it with the handler registered for its scheme.
+    ''' The link text goes to xdg-open, which opens it with the handler registered for its scheme.
     ''' </summary>
     Private Sub Maincard_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs) Handles Maincard.LinkClicked
 
         ' Open a link from the card
 
-        Process.Start(e.LinkText)
+        Process.Start("xdg-open", e.LinkText)
 
     End Sub
 

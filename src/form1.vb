@@ -961,7 +961,7 @@ Public Class form1
     End Sub
 
     Private Sub bxcontent_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs) Handles bxcontent.LinkClicked
-        System.Diagnostics.Process.Start(e.LinkText)
+        System.Diagnostics.Process.Start("xdg-open", e.LinkText)
     End Sub
 
 

@@ -165,4 +165,108 @@ Public Class CardWindowTests
         Assert.Equal({"Font: "}, Prompts.Select(Function(p) p.Substring(0, p.IndexOf(": ") + 2)))
         window.Close()
     End Sub
+
+    <Fact>
+    Public Sub OpenCardFileSavesPendingCardAndOpensEditor()
+        Dim folder As String = Install()
+        Seed("Recipes", "Soups")
+        Dim window As form1 = Started()
+        Fill(window, "Recipes", "Soups", "Leek soup", "Grandmother", "Leeks.")
+        Dim listed As String() = Nothing
+        Answer(Sub(f)
+                   Dim editor As Main = CType(f, Main)
+                   listed = editor.m_list.Items.Cast(Of String)().ToArray()
+                   Click(editor.ToolBar1, editor.Gotocard)
+               End Sub)
+        Click(window.ToolBar1, window.Gotoeditor)
+        Assert.Equal({"Recipes"}, listed)
+        Assert.Equal("Leek soup", CType(Register()(0), Card).Title)
+        Assert.True(File.Exists(folder & "/Recipes/Soups/2"))
+        Assert.Equal("1", File.ReadAllText(folder & "/editorusage.txt").Trim())
+        window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub QuitSavesPendingCardWritesRegisterAndEnds()
+        Dim folder As String = Install()
+        Seed("Recipes", "Soups")
+        Dim window As form1 = Started()
+        Fill(window, "Recipes", "Soups", "Leek soup", "Grandmother", "Leeks.")
+        Click(window.ToolBar1, window.quit)
+        Assert.True(window.IsDisposed)
+        Assert.Equal("Leek soup", CType(Register()(0), Card).Title)
+        Assert.True(File.Exists(folder & "/Recipes/Soups/2"))
+    End Sub
+
+    <Fact>
+    Public Sub HelpMenuShowsGuideAndHowTos()
+        Install()
+        Dim window As form1 = Started()
+        Dim guide As String = Nothing
+        Answer(Sub(f)
+                   guide = Find(Of RichTextBox)(f).Text
+                   Find(Of Button)(f, "Exit").PerformClick()
+               End Sub)
+        window.Readmefirst.PerformClick()
+        Assert.StartsWith("Infobank user guide", guide)
+        For Each item As MenuItem In {window.help_add, window.help_edit, window.helpprint}
+            Answer(Sub(f) Find(Of Button)(f, "Exit").PerformClick())
+            item.PerformClick()
+            Assert.StartsWith(item.Text & ": ", Prompts.Last())
+        Next
+        window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub VideoDemoPlaysStopsAndExits()
+        Dim folder As String = Install()
+        Dim window As form1 = Started()
+        Dim shown As New List(Of String)
+        Answer(Sub(f)
+                   Dim videos As Videos = CType(f, Videos)
+                   videos.Playadd.PerformClick()
+                   shown.Add(videos.AxWindowsMediaPlayer1.Text)
+                   videos.btstop.PerformClick()
+                   shown.Add(videos.AxWindowsMediaPlayer1.Text)
+                   videos.Playedit.PerformClick()
+                   shown.Add(videos.AxWindowsMediaPlayer1.Text)
+                   videos.btexit.PerformClick()
+               End Sub)
+        window.menHowtoVideos.PerformClick()
+        Assert.Equal({"Playing " & folder & "/cardaddsession.wmv", "Stopped " & folder & "/cardaddsession.wmv", "Playing " & folder & "/cardeditsession.wmv"}, shown)
+        Assert.Equal(1, Prompts.Count)
+        window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub WrongRegistrationKeyWritesNothingAndAboutShows()
+        Dim folder As String = Install()
+        Dim window As form1 = Started()
+        Answer("OK", "123-45-67-8")
+        Answer("OK")
+        window.MenuItem5.PerformClick()
+        Assert.EndsWith("Purchase a registration key at beldaria.example", Prompts.Last())
+        Assert.Equal("", File.ReadAllText(folder & "/regist.txt"))
+        Answer("OK")
+        window.menabout.PerformClick()
+        Assert.StartsWith("About Infobank: ", Prompts.Last())
+        window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LinkInCardOpensWithSystemHandler()
+        Dim folder As String = Install()
+        File.WriteAllText(folder & "/browser", "#!/bin/sh" & vbLf & "echo ""$1"" > """ & folder & "/opened""" & vbLf)
+        Process.Start("chmod", "+x " & folder & "/browser").WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", folder & "/browser")
+        Dim window As form1 = Started()
+        Raise(window.bxcontent, "OnLinkClicked", New LinkClickedEventArgs("http://example.invalid/card"))
+        Dim waited As Integer
+        Do Until File.Exists(folder & "/opened") OrElse waited > 100
+            Threading.Thread.Sleep(100)
+            waited += 1
+        Loop
+        Assert.Equal("http://example.invalid/card", File.ReadAllText(folder & "/opened").Trim())
+        window.Close()
+    End Sub
 End Class
