@@ -722,6 +722,7 @@ Public Class Main
                     checkcollectionname()
                     If temptitlexit = 0 Then Exit For
                 Next
+                newcollection = infobankfolder & "/" & newcollectionname
                 ' The list is edited before collectionsave, which writes whatever the list holds.
                 m_list.Items.Remove(oldcollectionname)
                 m_list.Items.Add(newcollectionname)
@@ -823,6 +824,7 @@ Public Class Main
                 checktopicname()
                 If temptitlexit = 0 Then Exit For
             Next
+            newtopicfolder = infobankfolder & "/" & collectiontarget & "/" & newtopicname
 
             m_list.Items.Remove(oldtopicname)
             m_list.Items.Add(newtopicname)

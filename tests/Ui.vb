@@ -122,6 +122,38 @@ Public Module Ui
         window.bxcontent.Text = content
     End Sub
 
+    ''' <summary>Files a card as the card window does: its RTF file and its register entry.</summary>
+    Public Sub SeedCard(ByVal collection As String, ByVal topic As String, ByVal number As Integer, ByVal title As String, ByVal text As String)
+        Using content As New RichTextBox With {.Text = text}
+            content.SaveFile(Installation.infobankfolder & "/" & collection & "/" & topic & "/" & number, RichTextBoxStreamType.RichText)
+        End Using
+        Dim cards As ArrayList = Register()
+        cards.Add(New Card With {.cdnumber = number, .Title = title, .Topic = topic, .Cdcollection = collection, .Source = "Aunt", .cddate = Now})
+        Using s As New FileStream(Installation.infobankfolder & "/regcardlist.bin", FileMode.Create)
+            Dim formatter As New BinaryFormatter()
+            formatter.Serialize(s, cards)
+        End Using
+        File.AppendAllText(Installation.infobankfolder & "/titlelist.txt", title & vbCrLf)
+    End Sub
+
+    Public Function Editor() As Main
+        Dim window As New Main()
+        window.Show()
+        Return window
+    End Function
+
+    ''' <summary>Clicks each item in turn in the editor's list.</summary>
+    Public Sub Browse(ByVal window As Main, ParamArray ByVal items() As String)
+        For Each item As String In items
+            window.m_list.SelectedItem = item
+            Raise(window.m_list, "OnClick", EventArgs.Empty)
+        Next
+    End Sub
+
+    Public Function Listed(ByVal window As Main) As String()
+        Return window.m_list.Items.Cast(Of String)().ToArray()
+    End Function
+
     Public Function Started() As form1
         Dim window As New form1()
         window.Show()
