@@ -1382,6 +1382,8 @@ Public Class Main
 
         Dim font As New Font("Arial", 10)
         Dim pen As System.Drawing.Pen = New System.Drawing.Pen(Color.Black, 2)
+        ' Mono's printer graphics draw text in points: the page is laid out in 1/100 inch as 0.72 points.
+        If Not PrintDocument1.PrintController.IsPreview Then e.Graphics.PageUnit = GraphicsUnit.Point : e.Graphics.ScaleTransform(0.72F, 0.72F)
 
         ' The title, collection, topic, source and date header is drawn only on the first page of
         ' a job.

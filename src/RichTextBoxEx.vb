@@ -19,6 +19,8 @@ Public Class RichTextBoxEx
         Dim pagetext As String = Text.Substring(charFrom, charTo - charFrom)
         Dim charsfitted, linesfilled As Integer
         e.Graphics.MeasureString(pagetext, Font, e.MarginBounds.Size, pagelayout, charsfitted, linesfilled)
+        ' The line break after the last whole line ends this page rather than starting the next.
+        If charsfitted < pagetext.Length AndAlso pagetext(charsfitted) = vbLf Then charsfitted += 1
         If Not measureOnly Then
             e.Graphics.DrawString(pagetext.Substring(0, charsfitted), Font, Brushes.Black, e.MarginBounds, pagelayout)
         End If
