@@ -1737,6 +1737,8 @@ Public Class Main
 
         Else
 
+            ' Mono's preview runs the job through its own controller only when the document holds a plain one.
+            PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController()
             If PrintPreviewDialog1.ShowDialog() = DialogResult.OK Then
 
                 PrintDocument1.Print()

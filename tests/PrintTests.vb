@@ -26,8 +26,11 @@ Public Class PrintTests
     End Function
 
     <Fact>
-    Public Sub PreviewOfLongCardHasHeaderOnFirstPageOnly()
+    Public Sub PreviewAfterAPrintHasHeaderOnFirstPageOnly()
         Dim window As Main = LongCard()
+        Answer("OK")
+        Answer(Sub(f) CType(f.AcceptButton, Button).PerformClick())
+        window.Mnprint.PerformClick()
         Dim headers As Boolean() = Nothing, texts As Boolean() = Nothing
         Answer(Sub(f)
                    Dim preview As PrintPreviewControl = CType(f, PrintPreviewDialog).PrintPreviewControl
