@@ -115,7 +115,7 @@ Partial Class Main
         Me.ToolBar1.ShowToolTips = True
         Me.ToolBar1.Size = New System.Drawing.Size(827, 28)
         Me.ToolBar1.TabIndex = 2
-        Me.ToolBar1.TextAlign = System.Windows.Forms.ToolBarTextAlign.Right
+        Me.ToolBar1.TextAlign = System.Windows.Forms.ToolBarTextAlign.Underneath
         Me.ToolBar1.Wrappable = False
         '
         'Collectionview

@@ -106,8 +106,8 @@ Public Class Main
 
                 End If
 
-                ' Yes saves to the file of the card last selected, then hides the form instead of
-                ' closing it.
+                ' Yes saves to the file of the card last selected, then ends the dialog, which hides the
+                ' form instead of closing it.
                 If response = DialogResult.Yes Then
 
                     cardedited = 0
@@ -115,7 +115,7 @@ Public Class Main
                     Maincard.SaveFile(cardfilename, RichTextBoxStreamType.RichText)
                     Maincard.Clear()
                     resetsetcardremoval()
-                    Me.Visible = False
+                    Me.DialogResult = DialogResult.Yes
 
                 End If
 

@@ -181,19 +181,28 @@ Public Class EditorTests
     <Fact>
     Public Sub ExitEditorOffersToSaveEditedCard()
         Dim folder As String = Filled()
-        Dim window As Main = Editor()
-        Browse(window, "Recipes", "Soups", "Leek soup")
-        window.Maincard.Text = "Leeks only."
-        Answer("Cancel")
-        Click(window.ToolBar1, window.Gotocard)
-        Assert.True(window.Visible)
-        Answer("Yes")
-        Click(window.ToolBar1, window.Gotocard)
-        Assert.False(window.Visible)
+        Dim window As form1 = Started()
+        Dim stayed As Boolean
+        Answer(Sub(f)
+                   Dim editor As Main = CType(f, Main)
+                   Browse(editor, "Recipes", "Soups", "Leek soup")
+                   editor.Maincard.Text = "Leeks only."
+                   Answer("Cancel")
+                   Click(editor.ToolBar1, editor.Gotocard)
+                   stayed = editor.Visible
+                   Answer("Yes")
+                   Click(editor.ToolBar1, editor.Gotocard)
+               End Sub)
+        Click(window.ToolBar1, window.Gotoeditor)
+        Assert.True(window.Enabled)
+        Assert.True(stayed)
         Dim saved As New RichTextBox()
         saved.LoadFile(folder & "/Recipes/Soups/2")
         Assert.Equal("Leeks only.", saved.Text.Trim())
         Assert.EndsWith("Do you want to save your edited card?", Prompts.Last())
+        Answer(Sub(f) Click(CType(f, Main).ToolBar1, CType(f, Main).Gotocard))
+        Click(window.ToolBar1, window.Gotoeditor)
+        Assert.StartsWith("Main: ", Prompts.Last())
         window.Close()
     End Sub
 

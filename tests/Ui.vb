@@ -51,6 +51,7 @@ Public Module Ui
         Next
         If prompt Is Nothing OrElse prompt.Tag Is "answered" Then Exit Sub
         prompt.Tag = "answered"
+        AddHandler prompt.VisibleChanged, Sub() If Not prompt.Visible Then prompt.Tag = Nothing
         Dim message As FieldInfo = prompt.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
         Dim said As String = prompt.Text & ": " & If(message Is Nothing, "", CStr(message.GetValue(prompt)))
         For Each label As Label In FindAll(Of Label)(prompt)
@@ -61,7 +62,7 @@ Public Module Ui
             prompt.Close()
         Else
             Prompts.Add(said)
-            Answers.Dequeue()(prompt)
+            prompt.BeginInvoke(Answers.Dequeue(), prompt)
         End If
     End Sub
 
