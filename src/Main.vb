@@ -731,22 +731,16 @@ Public Class Main
                 ' changing from old collection to new one
                 Dim collectionchange As String
                 collectionchange = infobankfolder & "/" & oldcollectionname
-                Dim directories() As String = Directory.GetFileSystemEntries(collectionchange)
-                Dim str As String
-                Dim dir As String
-                For Each str In directories
-                    If Directory.Exists(str) Then
-                        dir = newcollection + str
-                        Directory.Move(collectionchange, newcollection)
-                    End If
-                Next
+                Directory.Move(collectionchange, newcollection)
                 ' The topic list file is named after its collection, so it is renamed after the
                 ' folder moves. For example, renaming Old to New copies New\OldTopic.txt to
-                ' New\NewTopic.txt, then deletes the old file.
+                ' New\NewTopic.txt, then deletes the old file. A collection with no topics has none.
                 newcollectionTopicfile = newcollection + "/" + newcollectionname + "Topic.txt"
                 oldcollectionTopicfile = newcollection + "/" + oldcollectionname + "Topic.txt"
-                File.Copy(oldcollectionTopicfile, newcollectionTopicfile)
-                File.Delete(oldcollectionTopicfile)
+                If File.Exists(oldcollectionTopicfile) Then
+                    File.Copy(oldcollectionTopicfile, newcollectionTopicfile)
+                    File.Delete(oldcollectionTopicfile)
+                End If
 
                 ' writing changed collections
 

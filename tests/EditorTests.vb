@@ -227,6 +227,20 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub RenameCollectionWithoutTopicsMovesItsFolder()
+        Dim folder As String = Install()
+        Seed("Empty")
+        Dim window As Main = Editor()
+        Answer("Yes")
+        Click(window.ToolBar1, window.Renamecollection)
+        Answer("OK", "Bare")
+        Browse(window, "Empty")
+        Assert.True(Directory.Exists(folder & "/Bare"))
+        Assert.False(Directory.Exists(folder & "/Empty"))
+        Assert.Equal({"Bare"}, File.ReadAllLines(folder & "/collectionlist.txt"))
+    End Sub
+
+    <Fact>
     Public Sub RenameTopicAsksAgainForExistingName()
         Dim folder As String = Filled()
         File.Delete(folder & "/Recipes/Cakes/4")
