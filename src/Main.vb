@@ -558,7 +558,7 @@ Public Class Main
             collection0 = collectiontarget
             collectionlocation = infobankfolder & "/" & collectiontarget
             ' Each collection folder holds a topic list named after the collection. For example,
-            ' "Recipes" gives Recipes\RecipesTopic.txt.
+            ' "Recipes" gives Recipes/RecipesTopic.txt.
             topiclocation = collectionlocation & "/" & collectiontarget & "Topic.txt"
             filetarget = topiclocation
             listread()
@@ -733,8 +733,8 @@ Public Class Main
                 collectionchange = infobankfolder & "/" & oldcollectionname
                 Directory.Move(collectionchange, newcollection)
                 ' The topic list file is named after its collection, so it is renamed after the
-                ' folder moves. For example, renaming Old to New copies New\OldTopic.txt to
-                ' New\NewTopic.txt, then deletes the old file. A collection with no topics has none.
+                ' folder moves. For example, renaming Old to New copies New/OldTopic.txt to
+                ' New/NewTopic.txt, then deletes the old file. A collection with no topics has none.
                 newcollectionTopicfile = newcollection + "/" + newcollectionname + "Topic.txt"
                 oldcollectionTopicfile = newcollection + "/" + oldcollectionname + "Topic.txt"
                 If File.Exists(oldcollectionTopicfile) Then
@@ -1666,7 +1666,7 @@ Public Class Main
         Dim all_items As Object
         Dim storename As FileStream
         Dim topicfilename As Object
-        ' Example: collection Recipes gives Recipes\RecipesTopic.txt inside the data folder.
+        ' Example: collection Recipes gives Recipes/RecipesTopic.txt inside the data folder.
         topicfilename = infobankfolder & "/" & collectiontarget & "/" & collectiontarget & "Topic.txt"
         storename = New FileStream(topicfilename, FileMode.Create)
         Dim write_name As New StreamWriter(storename)
@@ -1903,7 +1903,7 @@ Public Class Main
             Dim cdnumb As Integer
             cdnumb = CType(stringnum, Integer)
             ' Card files are named only by their number inside the topic folder. For example,
-            ' topic folder Soups and number 12 give Soups\12.
+            ' topic folder Soups and number 12 give Soups/12.
             cardfilename = cardlocation & "/" & stringnum
 
             Maincard.Clear()
