@@ -1,5 +1,3 @@
-Imports System.Runtime.Serialization.Formatters.Binary
-
 Public Class CardWindowTests
 
     <Fact>
