@@ -1751,6 +1751,8 @@ Public Class Main
             If savebeforeprint = True Then
 
                 PrintDialog1.ShowDialog()
+                ' Mono's preview leaves its own controller on the document, which prints nothing.
+                PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController()
                 PrintDocument1.Print()
 
 

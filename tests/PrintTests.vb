@@ -25,8 +25,25 @@ Public Class PrintTests
         Return False
     End Function
 
+    Private ReadOnly printed As String = Directory.CreateDirectory(Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")).FullName
+
+    ''' <summary>The text of the newest PDF once there are more than before, waiting until it holds ending.</summary>
+    Private Function PrintedText(ByVal before As Integer, ByVal ending As String) As String
+        Dim text As String = ""
+        Dim waited As Integer
+        Do Until text.Contains(ending) OrElse waited > 300
+            Threading.Thread.Sleep(100)
+            waited += 1
+            If Directory.GetFiles(printed).Length > before Then
+                Dim pdftotext As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Directory.GetFiles(printed).OrderBy(Function(f) File.GetLastWriteTime(f)).Last() & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+                text = pdftotext.StandardOutput.ReadToEnd()
+            End If
+        Loop
+        Return text
+    End Function
+
     <Fact>
-    Public Sub PreviewAfterAPrintHasHeaderOnFirstPageOnly()
+    Public Sub PreviewAfterAPrintHasHeaderOnFirstPageOnlyAndAPrintAfterThePreviewLands()
         Dim window As Main = LongCard()
         Answer("OK")
         Answer(Sub(f) CType(f.AcceptButton, Button).PerformClick())
@@ -43,13 +60,17 @@ Public Class PrintTests
         window.Mnprintpreview.PerformClick()
         Assert.Equal({True, False, False}, headers)
         Assert.Equal({True, True, True}, texts)
+        Dim before As Integer = Directory.GetFiles(printed).Length
+        window.Maincard.AppendText(vbLf & "After the preview.")
+        Answer("OK")
+        Answer(Sub(f) CType(f.AcceptButton, Button).PerformClick())
+        window.Mnprint.PerformClick()
+        Assert.Contains("After the preview.", PrintedText(before, "After the preview."))
     End Sub
 
     <Fact>
     Public Sub PrintSavesEditedCardFirstAndLandsAsPdf()
         Dim window As Main = LongCard()
-        Dim printed As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
-        Directory.CreateDirectory(printed)
         Dim before As Integer = Directory.GetFiles(printed).Length
         window.Maincard.AppendText(vbLf & "The end.")
         Answer("Cancel")
@@ -64,16 +85,7 @@ Public Class PrintTests
         Dim saved As New RichTextBox()
         saved.LoadFile(Installation.infobankfolder & "/Recipes/Soups/2")
         Assert.EndsWith("The end.", saved.Text.Trim())
-        Dim text As String = ""
-        Dim waited As Integer
-        Do Until text.Contains("The end.") OrElse waited > 300
-            Threading.Thread.Sleep(100)
-            waited += 1
-            If Directory.GetFiles(printed).Length > before Then
-                Dim pdftotext As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Directory.GetFiles(printed).OrderBy(Function(f) File.GetLastWriteTime(f)).Last() & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-                text = pdftotext.StandardOutput.ReadToEnd()
-            End If
-        Loop
+        Dim text As String = PrintedText(before, "The end.")
         Assert.Matches("Title: +Leek soup\s+Collection: +Recipes +Topic: +Soups\s+Source: +Aunt +Date: +\d", text)
         For line As Integer = 1 To 150
             Assert.Single(System.Text.RegularExpressions.Regex.Matches(text, "Line " & line & " of"))
