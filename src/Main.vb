@@ -600,7 +600,7 @@ Public Class Main
 
             For Each selected_topic In restoredcdregister
 
-                If selected_topic.Topic = topictarget Then
+                If selected_topic.Topic = topictarget And selected_topic.Cdcollection = collectiontarget Then
 
                     m_list.Items.Add(selected_topic.Title)
 
@@ -1350,7 +1350,7 @@ Public Class Main
 
         For Each selected_topic In restoredcdregister
 
-            If selected_topic.Topic = topictarget Then
+            If selected_topic.Topic = topictarget And selected_topic.Cdcollection = collectiontarget Then
 
                 m_list.Items.Add(selected_topic.Title)
 
@@ -1699,7 +1699,7 @@ Public Class Main
 
         For Each item In sets
 
-            If item.Topic <> oldtopicname Then
+            If item.Topic <> oldtopicname Or item.Cdcollection <> collectiontarget Then
                 changed.Add(item)
             End If
 
