@@ -1750,10 +1750,11 @@ Public Class Main
 
             If savebeforeprint = True Then
 
-                PrintDialog1.ShowDialog()
-                ' Mono's preview leaves its own controller on the document, which prints nothing.
-                PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController()
-                PrintDocument1.Print()
+                If PrintDialog1.ShowDialog() = DialogResult.OK Then
+                    ' Mono's preview leaves its own controller on the document, which prints nothing.
+                    PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController()
+                    PrintDocument1.Print()
+                End If
 
 
             Else
@@ -1773,8 +1774,7 @@ Public Class Main
     ''' </summary>
     Private Sub savebeforeprinting()
 
-        ' Saving happens only when the card counts as edited. Otherwise savebeforeprint keeps its
-        ' earlier value.
+        ' Saving happens only when the card counts as edited. Otherwise the card prints as saved.
         If cardedited = 1 Then
             response = MessageBox.Show("I need to save it first.", "Help me", MessageBoxButtons.OKCancel)
 
@@ -1795,6 +1795,8 @@ Public Class Main
             End If
 
         Else
+
+            savebeforeprint = True
 
         End If
 

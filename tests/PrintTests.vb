@@ -62,7 +62,12 @@ Public Class PrintTests
         Assert.Equal({True, True, True}, texts)
         Dim before As Integer = Directory.GetFiles(printed).Length
         window.Maincard.AppendText(vbLf & "After the preview.")
+        Dim begun As Integer
+        AddHandler window.PrintDocument1.BeginPrint, Sub() begun += 1
         Answer("OK")
+        Answer("Cancel")
+        window.Mnprint.PerformClick()
+        Assert.Equal(0, begun)
         Answer(Sub(f) CType(f.AcceptButton, Button).PerformClick())
         window.Mnprint.PerformClick()
         Assert.Contains("After the preview.", PrintedText(before, "After the preview."))
@@ -92,5 +97,13 @@ Public Class PrintTests
         Next
         Assert.Equal(2, text.Split(ChrW(12)).Count(Function(page) page.Contains("Line ")))
         Assert.Equal(5, Prompts.Count)
+        window.Maincard.AppendText(vbLf & "Unsaved.")
+        Answer("Cancel")
+        Answer("OK")
+        window.Mnprint.PerformClick()
+        Click(window.ToolBar1, window.SaveCard)
+        Answer(Sub(f) f.Close())
+        window.Mnprint.PerformClick()
+        Assert.StartsWith("Print: ", Prompts.Last())
     End Sub
 End Class
