@@ -434,8 +434,8 @@ Public Class form1
                 If listinput <> "z <Add new topic>" Then
                     cmtopic.Items.Add(listinput)
                 End If
-                listinput = myreadlist.ReadLine
             End If
+            listinput = myreadlist.ReadLine
         End While
         If cmtopic.Items.Contains("z <Add new topic>") = False Then
             cmtopic.Items.Add("z <Add new topic>")

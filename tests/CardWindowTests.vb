@@ -59,7 +59,8 @@ Public Class CardWindowTests
     <Fact>
     Public Sub ChoosingACollectionLoadsItsTopics()
         Install()
-        Seed("Recipes", "Soups", "Cakes")
+        ' The topic file holds Soups twice.
+        Seed("Recipes", "Soups", "Cakes", "Soups")
         Seed("Travel", "Islands")
         Dim window As form1 = Started()
         window.bxcollection.SelectedItem = "Recipes"
