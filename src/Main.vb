@@ -631,18 +631,17 @@ Public Class Main
             labeloff()
             switch = 1
             Statelabel.Visible = False
+            ' The register loses this collection's cards with the list entry, even when the
+            ' folder cannot be deleted below.
+            registercollectionremoval()
             Try
                 Directory.Delete(rempath, True)
-            Catch
-                MsgBox("nothing to remove")
+            Catch removal As Exception
+                MsgBox("I cannot remove the collection folder. " & removal.Message)
 
-                ' When the folder cannot be deleted, the sub exits here and the card register
-                ' keeps this collection's cards.
                 Exit Sub
 
             End Try
-
-            registercollectionremoval()
 
         ElseIf switch = 5 Then
 
@@ -1208,7 +1207,7 @@ Public Class Main
         cardedited = 0
         Dim editoru As StreamWriter
         editoru = File.CreateText(infobankfolder & "/cardedited.txt")
-        editoru.WriteLine(editorusage)
+        editoru.WriteLine(cardedited)
         editoru.Close()
 
     End Sub

@@ -135,7 +135,6 @@ Public Class form1
             End If
             Call collectionsave()
             Call topicsave()
-            Call writetitlelist()
             cardaddition = 1
             Call returningeditor()
             Call reseteditorusage()
@@ -146,6 +145,7 @@ Public Class form1
                 Exit Sub
             Finally
             End Try
+            Call writetitlelist()
             mycard.Title = tbtitle.Text
             mycard.Topic = cmtopic.SelectedItem
             mycard.Cdcollection = bxcollection.SelectedItem
