@@ -348,7 +348,6 @@ Public Class Main
 
                     Next
 
-                    cdnb = cdnb.ToString()
                     removalcardnumber = cdnb
                     ' The card file is the card number inside the collection and topic folders,
                     ' matching how cards are loaded.
@@ -779,7 +778,6 @@ Public Class Main
 
             ' renaming a topic
             Dim tempfolder As String
-            Dim newtopicfoldername As String
             oldtopicname = m_list.SelectedItem
             If response <> DialogResult.Yes Then
 
@@ -828,7 +826,6 @@ Public Class Main
             ' Writes the topic list from the list box, which already holds the new name, so the
             ' edit above must come first.
             updatetopiclist()
-            Dim cardfiles As Object = tempfolder + "Topic.txt"
             topicregisterupdate()
             switch = 2
             m_list.BackColor = Color.LightYellow
@@ -1315,7 +1312,6 @@ Public Class Main
         ' again, and the new answer is checked on the caller's next pass.
         temptitlexit = 0
         Dim fs_titles As New FileStream(infobankfolder & "/titlelist.txt", FileMode.Open)
-        Dim extittle As Integer
         Dim sr_titles As New StreamReader(fs_titles)
         Do While sr_titles.Peek() <> -1
             ' Exact, case-sensitive match against each stored title.
@@ -1576,7 +1572,6 @@ Public Class Main
 
         temptitlexit = 0
         Dim fs_titles As New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Open)
-        Dim extittle As Integer
         Dim sr_titles As New StreamReader(fs_titles)
         Do While sr_titles.Peek() <> -1
             If newcollectionname = sr_titles.ReadLine Then
@@ -1641,7 +1636,6 @@ Public Class Main
         ' topiclocation was set when the collection was opened, so this checks names within that
         ' collection only.
         Dim fs_titles As New FileStream(topiclocation, FileMode.Open)
-        Dim extittle As Integer
         Dim sr_titles As New StreamReader(fs_titles)
         Do While sr_titles.Peek() <> -1
             If newtopicname = sr_titles.ReadLine Then
@@ -1892,7 +1886,7 @@ Public Class Main
                 If theselected_card.Title = selectedcardtitle And theselected_card.Topic = topictarget Then
                     cdnbr = theselected_card.cdnumber
                     cardsource = theselected_card.Source
-                    carddate = CDate(theselected_card.cddate)
+                    carddate = theselected_card.cddate
 
                 Else
 
@@ -1901,13 +1895,9 @@ Public Class Main
 
             Next theselected_card
 
-            Dim stringnum As String
-            stringnum = cdnbr.ToString()
-            Dim cdnumb As Integer
-            cdnumb = CType(stringnum, Integer)
             ' Card files are named only by their number inside the topic folder. For example,
             ' topic folder Soups and number 12 give Soups/12.
-            cardfilename = cardlocation & "/" & stringnum
+            cardfilename = cardlocation & "/" & cdnbr
 
             Maincard.Clear()
             Statelabel.Text = "Card in the topic- " & topictarget

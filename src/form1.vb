@@ -99,9 +99,8 @@ Public Class form1
             mycard.cdnumber = openreader.ReadLine()
             openreader.Close()
             tal = mycard.cdnumber
-            Dim myfolderinfo, myinfo As String
+            Dim myinfo As String
             myinfo = infobankfolder & "/" & bxcollection.Text & "/" & cmtopic.Text & "/" & tal.ToString
-            myfolderinfo = infobankfolder & "/" & bxcollection.Text
             Dim myfileexist As FileStream
             Try
                 myfileexist = New FileStream(infobankfolder & "/titlelist.txt", FileMode.Open)
@@ -182,7 +181,6 @@ Public Class form1
 
 
     Private Sub bxcollection_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bxcollection.SelectedValueChanged
-        Dim numbers As Integer = bxcollection.Items.Count
         Dim rank As Integer
 
         If bxcollection.Text = "z <Add new collection>" Then
@@ -309,8 +307,6 @@ Public Class form1
             MessageBox.Show("You need to select or create a new collection first")
             Exit Sub
         End If
-        Dim numbers As Integer = cmtopic.Items.Count
-
         If cmtopic.Text = "z <Add new topic>" Then
             Dim addingtopic As String = InputBox("Enter new topic", "new topic")
             If addingtopic <> "" Then
