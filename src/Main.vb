@@ -248,7 +248,7 @@ Public Class Main
 
             Else
 
-                response = 7
+                response = DialogResult.No
                 m_list.BackColor = Color.LightYellow
                 switch = 1
 
