@@ -13,8 +13,8 @@ Public Class Main
     Private filetarget As String
     Private collectiontarget As String
     Private topictarget As String
-    Private deletedtitle As String
-    Private deletedtopictarget As String
+    Private oldtitle As String
+    Private listedtopictarget As String
     Private restoredcdregister As New Collections.ArrayList
     ''' <summary>
     ''' Drives both list events and toolbar actions. 1 means collections are listed, 2 topics, 3
@@ -327,20 +327,20 @@ Public Class Main
                 If response = DialogResult.Yes Then
 
                     Dim deletedcardtitle As String
-                    Dim restoredcdnumb As Card
+                    Dim restoredcard As Card
                     Dim cdnb As Integer
                     switch = 6
                     deletedcardtitle = m_list.SelectedItem
                     labelon()
                     readcardregister()
 
-                    For Each restoredcdnumb In restoredcdregister
+                    For Each restoredcard In restoredcdregister
 
                         ' Finds the card's number from the register by title and topic. If nothing
                         ' matches, cdnb stays 0.
-                        If restoredcdnumb.Title = deletedcardtitle And restoredcdnumb.Topic = topictarget Then
+                        If restoredcard.Title = deletedcardtitle And restoredcard.Topic = topictarget Then
 
-                            cdnb = restoredcdnumb.cdnumber
+                            cdnb = restoredcard.cdnumber
 
                         Else
 
@@ -462,7 +462,7 @@ Public Class Main
             Else
 
                 ' Keeps the old title so renewtitleregister can find the entries to rename.
-                deletedtitle = selectedcardtitle
+                oldtitle = selectedcardtitle
                 response = MessageBox.Show("Do you want to change the title of the card? ", "Confirm", MessageBoxButtons.YesNo)
                 If response = DialogResult.No Then Exit Sub
                 If response = DialogResult.Yes Then
@@ -585,23 +585,23 @@ Public Class Main
 
             End If
 
-            Dim selected_topic As Card
+            Dim selected_card As Card
             Topicview.Enabled = True
             bluefont.Enabled = True
             topictarget = m_list.SelectedItem
             ' Keeps the topic so renewcardlist can reload it after a title change.
-            deletedtopictarget = topictarget
+            listedtopictarget = topictarget
             cardlocation = collectionlocation & "/" & topictarget
             ' The card titles come from the binary register, not from the files in the topic
             ' folder.
             m_list.Items.Clear()
             readcardregister()
 
-            For Each selected_topic In restoredcdregister
+            For Each selected_card In restoredcdregister
 
-                If selected_topic.Topic = topictarget And selected_topic.Cdcollection = collectiontarget Then
+                If selected_card.Topic = topictarget And selected_card.Cdcollection = collectiontarget Then
 
-                    m_list.Items.Add(selected_topic.Title)
+                    m_list.Items.Add(selected_card.Title)
 
                 End If
 
@@ -846,15 +846,15 @@ Public Class Main
         ' save the collection list
         Dim fs_collection As New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Create)
         Dim sselect As Object
-        Dim swriter_topics As New StreamWriter(fs_collection)
+        Dim swriter_collections As New StreamWriter(fs_collection)
 
         For Each sselect In m_list.Items
 
-            swriter_topics.WriteLine(sselect.ToString)
+            swriter_collections.WriteLine(sselect.ToString)
 
         Next
 
-        swriter_topics.Close()
+        swriter_collections.Close()
         fs_collection.Close()
 
     End Sub
@@ -921,13 +921,13 @@ Public Class Main
 
         ' get the cards available at each topic
 
-        Dim every_topic As Card
+        Dim every_card As Card
 
-        For Each every_topic In restoredcdregister
+        For Each every_card In restoredcdregister
 
-            If every_topic.Topic = topictarget Then
+            If every_card.Topic = topictarget Then
 
-                m_list.Items.Add(every_topic.Title)
+                m_list.Items.Add(every_card.Title)
 
             Else
 
@@ -973,23 +973,23 @@ Public Class Main
         ' read collection .........
         Dim fs_collectionr As New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Open)
         Dim sr_newitems As New StreamReader(fs_collectionr)
-        Dim item_Renamed As Object
-        item_Renamed = sr_newitems.ReadLine
+        Dim item As Object
+        item = sr_newitems.ReadLine
         m_list.Items.Clear()
 
-        Do Until item_Renamed = Nothing
+        Do Until item = Nothing
 
             ' The collection placeholder entry is not listed.
-            If item_Renamed = "z <Add new collection>" Then
+            If item = "z <Add new collection>" Then
 
 
             Else
 
 
-                m_list.Items.Add(item_Renamed)
+                m_list.Items.Add(item)
             End If
 
-            item_Renamed = sr_newitems.ReadLine
+            item = sr_newitems.ReadLine
 
         Loop
 
@@ -1008,8 +1008,8 @@ Public Class Main
 
         'read binary registers of cards
         Dim fs_cdset As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.Open)
-        Dim sr_cdset As New BinaryFormatter
-        restoredcdregister = CType(sr_cdset.Deserialize(fs_cdset), ArrayList)
+        Dim formatter As New BinaryFormatter
+        restoredcdregister = CType(formatter.Deserialize(fs_cdset), ArrayList)
         fs_cdset.Close()
 
     End Sub
@@ -1024,21 +1024,21 @@ Public Class Main
         m_list.Items.Clear()
         Dim fs_items As New FileStream(filetarget, FileMode.Open)  'open the file
         Dim sr_items As New StreamReader(fs_items)
-        Dim item_Renamed As Object
-        item_Renamed = sr_items.ReadLine
+        Dim item As Object
+        item = sr_items.ReadLine
 
-        Do Until item_Renamed = Nothing
+        Do Until item = Nothing
 
-            If item_Renamed = "z <Add new collection>" Then
+            If item = "z <Add new collection>" Then
 
 
             Else
 
-                m_list.Items.Add(item_Renamed)
+                m_list.Items.Add(item)
 
             End If
 
-            item_Renamed = sr_items.ReadLine
+            item = sr_items.ReadLine
 
         Loop
 
@@ -1278,11 +1278,11 @@ Public Class Main
 
             ' A single pass keeps the register order. Entries with the old title are renamed in
             ' place.
-            If item.Title <> deletedtitle Then
+            If item.Title <> oldtitle Then
                 changed.Add(item)
             End If
 
-            If item.Title = deletedtitle Then
+            If item.Title = oldtitle Then
                 item.Title = newtitle
                 changed.Add(item)
 
@@ -1336,18 +1336,18 @@ Public Class Main
     Private Sub renewcardlist()
 
 
-        topictarget = deletedtopictarget
+        topictarget = listedtopictarget
         cardlocation = collectionlocation & "/" & topictarget
         m_list.Items.Clear()
         readcardregister()
 
-        Dim selected_topic As Card
+        Dim selected_card As Card
 
-        For Each selected_topic In restoredcdregister
+        For Each selected_card In restoredcdregister
 
-            If selected_topic.Topic = topictarget And selected_topic.Cdcollection = collectiontarget Then
+            If selected_card.Topic = topictarget And selected_card.Cdcollection = collectiontarget Then
 
-                m_list.Items.Add(selected_topic.Title)
+                m_list.Items.Add(selected_card.Title)
 
             Else
 
@@ -1528,7 +1528,7 @@ Public Class Main
     Private Sub registertopicremoval()
 
         ' Updating card register removing the total topic removed
-        Dim cardtopic As String
+        Dim cardfile As String
         Dim cardupdatefile As FileStream
         Dim formatter As BinaryFormatter
         Dim changed As ArrayList = New ArrayList()
@@ -1549,8 +1549,8 @@ Public Class Main
 
         Next item
 
-        cardtopic = infobankfolder & "/regcardlist.bin"
-        cardupdatefile = New FileStream(cardtopic, FileMode.Create)
+        cardfile = infobankfolder & "/regcardlist.bin"
+        cardupdatefile = New FileStream(cardfile, FileMode.Create)
         formatter.Serialize(cardupdatefile, changed)
         cardupdatefile.Close()
         removedcard = 1
@@ -1571,17 +1571,17 @@ Public Class Main
     Private Sub checkcollectionname()
 
         temptitlexit = 0
-        Dim fs_titles As New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Open)
-        Dim sr_titles As New StreamReader(fs_titles)
-        Do While sr_titles.Peek() <> -1
-            If newcollectionname = sr_titles.ReadLine Then
+        Dim fs_collections As New FileStream(infobankfolder & "/collectionlist.txt", FileMode.Open)
+        Dim sr_collections As New StreamReader(fs_collections)
+        Do While sr_collections.Peek() <> -1
+            If newcollectionname = sr_collections.ReadLine Then
                 temptitlexit = 1
                 Exit Do
             End If
         Loop
-        sr_titles.Close()
+        sr_collections.Close()
 
-        fs_titles.Close()
+        fs_collections.Close()
         If temptitlexit = 1 Then
             newcollectionname = InputBox("Existing collection. Change it.", " ")
         End If
@@ -1635,17 +1635,17 @@ Public Class Main
         temptitlexit = 0
         ' topiclocation was set when the collection was opened, so this checks names within that
         ' collection only.
-        Dim fs_titles As New FileStream(topiclocation, FileMode.Open)
-        Dim sr_titles As New StreamReader(fs_titles)
-        Do While sr_titles.Peek() <> -1
-            If newtopicname = sr_titles.ReadLine Then
+        Dim fs_topics As New FileStream(topiclocation, FileMode.Open)
+        Dim sr_topics As New StreamReader(fs_topics)
+        Do While sr_topics.Peek() <> -1
+            If newtopicname = sr_topics.ReadLine Then
                 temptitlexit = 1
                 Exit Do
             End If
         Loop
-        sr_titles.Close()
+        sr_topics.Close()
 
-        fs_titles.Close()
+        fs_topics.Close()
         If temptitlexit = 1 Then
             newtopicname = InputBox("Existing Topic in this collection. Change it.", " ")
         End If
