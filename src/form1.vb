@@ -19,8 +19,8 @@ Public Class form1
     Private editorusage As String
     Dim topic_collection_filename As String
     Private newtopiccheck As Boolean
-    Private s As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.OpenOrCreate)
-    Private tal As Integer
+    Private registerstream As New FileStream(infobankfolder & "/regcardlist.bin", FileMode.OpenOrCreate)
+    Private cdnumber As Integer
     Private newcollectiontag As Integer
     Private fileready As Boolean = True
     Private objmain As New Main()
@@ -63,17 +63,17 @@ Public Class form1
         newtopiccheck = True
         Call collectionread()
         cardaddition = 0
-        Dim formattor As BinaryFormatter
-        formattor = New BinaryFormatter()
+        Dim formatter As BinaryFormatter
+        formatter = New BinaryFormatter()
         Try
-            cardlist = formattor.Deserialize(s)
+            cardlist = formatter.Deserialize(registerstream)
         Catch exception As System.Exception
             MessageBox.Show("lost register. Contact customer service at www.beldaria.example.")
 
         Finally
         End Try
 
-        s.Close()
+        registerstream.Close()
         Call readregister()
 
 
@@ -98,9 +98,9 @@ Public Class form1
             End Try
             mycard.cdnumber = openreader.ReadLine()
             openreader.Close()
-            tal = mycard.cdnumber
+            cdnumber = mycard.cdnumber
             Dim myinfo As String
-            myinfo = infobankfolder & "/" & bxcollection.Text & "/" & cmtopic.Text & "/" & tal.ToString
+            myinfo = infobankfolder & "/" & bxcollection.Text & "/" & cmtopic.Text & "/" & cdnumber.ToString
             Dim myfileexist As FileStream
             Try
                 myfileexist = New FileStream(infobankfolder & "/titlelist.txt", FileMode.Open)
@@ -129,7 +129,7 @@ Public Class form1
                     tbtitle.Text = InputBox("Enter the new card title", " ")
                 End If
                 If titleresult = vbNo Then
-                    tbtitle.Text = tbtitle.Text & tal
+                    tbtitle.Text = tbtitle.Text & cdnumber
                 End If
             End If
             Call collectionsave()
@@ -337,9 +337,9 @@ Public Class form1
 
                 Else
                     Dim myfileexist3 As New FileStream(infobankfolder & "/generallist.txt", FileMode.Append)
-                    Dim writecolllist As New StreamWriter(myfileexist3)
-                    writecolllist.WriteLine(addingtopic)
-                    writecolllist.Close()
+                    Dim writegenerallist As New StreamWriter(myfileexist3)
+                    writegenerallist.WriteLine(addingtopic)
+                    writegenerallist.Close()
                     myfileexist3.Close()
                 End If
                 If cmtopic.Items.Contains(addingtopic) = False Then
@@ -499,9 +499,9 @@ Public Class form1
     End Sub
     Public Sub writetitlelist()
         Dim myfileexist3 As New FileStream(infobankfolder & "/titlelist.txt", FileMode.Append)
-        Dim writecolllist As New StreamWriter(myfileexist3)
-        writecolllist.WriteLine(tbtitle.Text)
-        writecolllist.Close()
+        Dim writetitles As New StreamWriter(myfileexist3)
+        writetitles.WriteLine(tbtitle.Text)
+        writetitles.Close()
         myfileexist3.Close()
     End Sub
 
@@ -521,12 +521,12 @@ Public Class form1
     End Sub
 
     Private Sub bxcollection_DropDown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bxcollection.DropDown
-        Call delcolledtioncheck()
+        Call delcollectioncheck()
         If coldeletion = 1 Then
             Call resetcollectiondroplist()
         End If
     End Sub
-    Private Sub delcolledtioncheck()
+    Private Sub delcollectioncheck()
         Dim openfile As StreamReader = File.OpenText(infobankfolder & "/coll_delete.txt")
         coldeletion = openfile.ReadLine()
         openfile.Close()
@@ -543,7 +543,7 @@ Public Class form1
         colldelete.Close()
     End Sub
 
-    Private Sub seteditorussage()
+    Private Sub seteditorusage()
         Dim seteditor As StreamWriter
         editorusage = 1
         seteditor = File.CreateText(infobankfolder & "/editorusage.txt")
@@ -765,7 +765,7 @@ Public Class form1
                     resetcardadd()
                 End If
             End If
-            Call seteditorussage()
+            Call seteditorusage()
             tbsource.Text = ""
             bxcontent.Clear()
             objmain.ShowDialog()
