@@ -617,7 +617,7 @@ Public Class Main
 
         ElseIf switch = 4 Then
 
-            ' Leaving; by now just remove a collection
+            ' Remove a collection
 
             collectionout = m_list.SelectedItem
             ' Before the folder is deleted, the list entry is removed and collectionsave rewrites
